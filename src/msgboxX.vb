@@ -1,0 +1,29 @@
+Public Class msgboxX
+
+    ' mb is shown again for every MsgBoxB, so title, text and icon are taken each time it shows.
+    Private Sub msgboxX_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        If Me.Visible = False Then Exit Sub
+        Me.Text = mbTitel
+        TextBox1.Text = mbText
+        TextBox1.SelectionLength = 0
+        Select Case mbIcon
+            Case 16 : PictureBox1.Image = SystemIcons.Hand.ToBitmap()
+            Case 32 : PictureBox1.Image = SystemIcons.Question.ToBitmap()
+            Case 48 : PictureBox1.Image = SystemIcons.Exclamation.ToBitmap()
+            Case 64 : PictureBox1.Image = SystemIcons.Information.ToBitmap()
+            Case Else : PictureBox1.Image = Nothing
+        End Select
+    End Sub
+
+    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
+        mbOK = 1
+        Me.Hide()
+    End Sub
+
+    ' The one instance mb is reused, so closing only hides it.
+    Private Sub msgboxX_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
+        e.Cancel = True
+        Me.Hide()
+    End Sub
+End Class
