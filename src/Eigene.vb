@@ -117,8 +117,8 @@ Public Class Eigene
         Label2.Text = "Category:"
         Button3.Text = "New"
         Button1.Text = "Add Cam"
-        ListView1.Columns(1).Text = "Topic"
-        ListView1.Columns(2).Text = "Category"
+        ListView1.Columns(0).Text = "Topic"
+        ListView1.Columns(1).Text = "Category"
         MenuItem1.Text = "Menu"
         MenuItem2.Text = "Delete Row"
         MenuItem4.Text = "Help..."
@@ -308,6 +308,7 @@ Public Class Eigene
     End Sub
 
     Private Sub Form2_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+        initdisplay()
     End Sub
 
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged

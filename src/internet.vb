@@ -24,14 +24,14 @@ Public Class internet
             ' If no card is found, getstoragecard returns Nothing and the path becomes just
             ' "\Temp".
             pfad = getstoragecard() & "\Temp"
-            x = Registry.CurrentUser.OpenSubKey("\Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", True)
+            x = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", True)
             x.SetValue("Cache", pfad, Microsoft.Win32.RegistryValueKind.String)
             x.Close()
             Exit Sub
         End If
         ' Unchecking restores this fixed default cache folder.
         Dim startspeicher As String = "\Windows\Profiles\guest\Temporary Internet Files"
-        x = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("\Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", True)
+        x = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", True)
         x.SetValue("Cache", startspeicher, Microsoft.Win32.RegistryValueKind.String)
         x.Close()
     End Sub
