@@ -157,6 +157,7 @@ Public Class Eigene
                 analyse.Close()
             End If
         Catch ex As Exception
+            If analyse IsNot Nothing Then analyse.Close()
         End Try
     End Sub
 
