@@ -9,7 +9,7 @@ Module Module1
     ' The settings as last read or saved, so a caller can tell whether a dialog changed them.
     Public st As String
     Public Power As Boolean
-    Public Pfad As String = AppDomain.CurrentDomain.BaseDirectory
+    Public Pfad As String = IO.Path.GetDirectoryName(GetType(Module1).Assembly.Location) & IO.Path.DirectorySeparatorChar
 
     Const Einstellungen As String = "Einstellungen.txt"
 
