@@ -44,7 +44,7 @@ Partial Public Class msgboxX
         Me.TextBox1.ReadOnly = True
         Me.TextBox1.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.TextBox1.Size = New System.Drawing.Size(184, 252)
-        Me.TextBox1.TabIndex = 0
+        Me.TextBox1.TabStop = False
         '
         'msgboxX
         '
@@ -55,6 +55,7 @@ Partial Public Class msgboxX
         Me.Controls.Add(Me.PictureBox1)
         Me.Menu = Me.mainMenu1
         Me.MinimizeBox = False
+        Me.TopMost = True
         Me.Name = "msgboxX"
         Me.ResumeLayout(False)
 

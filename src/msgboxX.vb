@@ -3,9 +3,10 @@ Public Class msgboxX
     ' mb is shown again for every MsgBoxB, so title, text and icon are taken each time it shows.
     Private Sub msgboxX_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         If Me.Visible = False Then Exit Sub
+        ' Shown from a modal dialog (Eigene), it must stay usable and on top of it.
+        Me.Enabled = True
         Me.Text = mbTitel
         TextBox1.Text = mbText
-        TextBox1.SelectionLength = 0
         Select Case mbIcon
             Case 16 : PictureBox1.Image = SystemIcons.Hand.ToBitmap()
             Case 32 : PictureBox1.Image = SystemIcons.Question.ToBitmap()
