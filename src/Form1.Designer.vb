@@ -214,6 +214,7 @@ Partial Class Form1
         Me.Controls.Add(Me.ListView1)
         Me.Controls.Add(Me.WebBrowser1)
         Me.Controls.Add(Me.PictureBox1)
+        Me.KeyPreview = True
         Me.Menu = Me.mainMenu1
         Me.Name = "Form1"
         Me.Text = "Internet Zeitung"
