@@ -12,7 +12,6 @@ Public Class Jobs
     <Fact>
     Public Sub J01_Start_ShowsTitledPictureAndStartPage()
         Run(Sub()
-                IO.File.Delete(Settings)
                 Dim f = Zeige()
                 Assert.Equal("Internet Zeitung", f.Text)
                 ' Xvfb's 1280x1024 is no listed size, so 800.jpg is loaded, with "Zeitung" in white.
@@ -127,7 +126,6 @@ Public Class Jobs
     <Fact>
     Public Sub J08_Internet_CacheOnCardWrittenAndSaved()
         Run(Sub()
-                IO.File.Delete(Settings)
                 Dim key = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders")
                 key.SetValue("Cache", "\Windows\Profiles\guest\Temporary Internet Files")
                 key.Close()
@@ -151,7 +149,6 @@ Public Class Jobs
     <Fact>
     Public Sub J09_EditOwnList_AddedRowIsSavedAndShown()
         Run(Sub()
-                IO.File.Delete(Liste)
                 Sobald("Eigene", Sub(d As Eigene)
                                      d.TextBox1.Text = "Sport"
                                      d.TextBox2.Text = "News"
@@ -219,7 +216,6 @@ Public Class Jobs
     <Fact>
     Public Sub J13_Exit_SavesAndNextStartReopensList()
         Run(Sub()
-                IO.File.Delete(Settings)
                 SchreibeListe()
                 Dim f = Zeige()
                 f.MenuItem15.PerformClick()
@@ -270,7 +266,9 @@ Public Class Jobs
         Run(Sub()
                 Dim f = Zeige()
                 Dim texte = Antworte(DialogResult.OK)
-                GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {New KeyPressEventArgs("z"c)})
+                ' The key reaches the control that has the focus, the browser, as a WM_CHAR.
+                Dim taste = Message.Create(f.WebBrowser1.Handle, &H102, New IntPtr(AscW("z"c)), IntPtr.Zero)
+                GetType(Control).GetMethod("ProcessKeyMessage", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.WebBrowser1, {taste})
                 Assert.Equal({"z"}, texte)
             End Sub)
     End Sub

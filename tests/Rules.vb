@@ -5,7 +5,6 @@ Imports Microsoft.Win32
 Public Class Rules
     ' The Eigene dialog as Form1 opens it, on a list file with these lines ("" for no file).
     Public Shared Function Eigene(ByVal zeilen As String) As Eigene
-        IO.File.Delete(Jobs.Liste)
         If zeilen <> "" Then IO.File.WriteAllText(Jobs.Liste, zeilen)
         readSprache()
         Dim d As New Eigene
@@ -113,7 +112,6 @@ Public Class Rules
     <Fact>
     Public Sub Settings_RoundTripAndMissingFile()
         Run(Sub()
-                IO.File.Delete(Jobs.Settings)
                 ex = True
                 ie = True
                 lesen()

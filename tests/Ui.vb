@@ -2,10 +2,14 @@ Imports System.Collections.Concurrent
 Imports System.Reflection
 
 ' Runs every test on one thread of its own, as the program runs on one UI thread, in German unless
-' a test switches. tests/run.sh gives them their own working folder, HOME and registry.
+' a test switches, without settings or list files. tests/run.sh gives them their own working
+' folder, HOME and registry.
 Module Ui
     Private ReadOnly Arbeit As New BlockingCollection(Of Action)
     Private ReadOnly Uhren As New List(Of Timer)
+    ' The dialogs that Sobald acted on: a closed modal dialog is not disposed by the program, and
+    ' Mono's finalizer for a form fails on its owner, which ends the whole run.
+    Private ReadOnly Dialoge As New List(Of Form)
     Private Fehler As Exception
 
     Sub New()
@@ -23,6 +27,9 @@ Module Ui
         Using fertig As New Threading.ManualResetEventSlim
             Arbeit.Add(Sub()
                            Fehler = Nothing
+                           IO.File.Delete(Jobs.Settings)
+                           IO.File.Delete(Jobs.Liste)
+                           IO.File.Delete("My Documents\Internet Newspaper.txt")
                            Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("de-DE")
                            Try
                                test()
@@ -33,9 +40,10 @@ Module Ui
                                u.Dispose()
                            Next
                            Uhren.Clear()
-                           For Each f In Application.OpenForms.Cast(Of Form)().ToArray()
+                           For Each f In Application.OpenForms.Cast(Of Form)().Concat(Dialoge).ToArray()
                                If f Is mb Then f.Hide() Else f.Dispose()
                            Next
+                           Dialoge.Clear()
                            fertig.Set()
                        End Sub)
             fertig.Wait()
@@ -59,6 +67,7 @@ Module Ui
                                  Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = typ AndAlso x.Visible)
                                  If f Is Nothing Then Exit Sub
                                  If Not immer Then uhr.Stop()
+                                 Dialoge.Add(f)
                                  Try
                                      tun(f)
                                  Catch e As Exception
