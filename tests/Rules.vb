@@ -23,6 +23,16 @@ Public Class Rules
     End Sub
 
     <Fact>
+    Public Sub Eigene_LayoutFollowsPortraitOrLandscape()
+        Run(Sub()
+                Dim d = Eigene("")
+                Assert.Equal({176, 300}, {d.ListView1.Top, d.ListView1.Columns(2).Width})
+                d.ClientSize = New Size(320, 240)
+                Assert.Equal({128, 0}, {d.ListView1.Top, d.ListView1.Columns(2).Width})
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Eigene_OneEmptyFieldSavesNothing()
         Run(Sub()
                 Dim d = Eigene("A|B|C" & vbLf)
