@@ -3,7 +3,7 @@ Public Class msgboxX
     ' mb is shown again for every MsgBoxB, so title, text and icon are taken each time it shows.
     Private Sub msgboxX_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         If Me.Visible = False Then Exit Sub
-        ' Shown from a modal dialog (Eigene), it must stay usable and on top of it.
+        ' Shown from a modal dialog (Eigene), it must stay usable; TopMost keeps it above the dialog.
         Me.Enabled = True
         Me.Text = mbTitel
         TextBox1.Text = mbText

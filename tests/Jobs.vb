@@ -33,8 +33,7 @@ Public Class Jobs
                 f = Zeige()
                 Assert.Equal(1, Sprache)
                 Assert.Equal({"Startpage", "Menu", "Topic", "Category"}, {f.MenuItem1.Text, f.MenuItem2.Text, f.ListView1.Columns(0).Text, f.ListView1.Columns(1).Text})
-                Dim d As New Eigene
-                d.Show()
+                Dim d = Rules.Eigene("")
                 Assert.Equal({"Topic", "Category", "URL"}, d.ListView1.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text))
                 Assert.Equal({"Topic|Category|URL"}, IO.File.ReadAllLines("My Documents\Internet Newspaper.txt"))
             End Sub)
