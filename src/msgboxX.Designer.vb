@@ -55,7 +55,6 @@ Partial Public Class msgboxX
         Me.Controls.Add(Me.PictureBox1)
         Me.Menu = Me.mainMenu1
         Me.MinimizeBox = False
-        Me.TopMost = True
         Me.Name = "msgboxX"
         Me.ResumeLayout(False)
 

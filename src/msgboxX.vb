@@ -3,8 +3,6 @@ Public Class msgboxX
     ' mb is shown again for every MsgBoxB, so title, text and icon are taken each time it shows.
     Private Sub msgboxX_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         If Me.Visible = False Then Exit Sub
-        ' Shown from a modal dialog (Eigene), it must stay usable; TopMost keeps it above the dialog.
-        Me.Enabled = True
         Me.Text = mbTitel
         TextBox1.Text = mbText
         Select Case mbIcon
@@ -18,13 +16,7 @@ Public Class msgboxX
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         mbOK = 1
-        Me.Hide()
-    End Sub
-
-    ' The one instance mb is reused, so closing only hides it.
-    Private Sub msgboxX_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
-        e.Cancel = True
-        Me.Hide()
+        ' Ends ShowDialog; a modal form is only hidden, so the one instance mb can show again.
+        Me.DialogResult = DialogResult.OK
     End Sub
 End Class

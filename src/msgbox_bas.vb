@@ -8,9 +8,9 @@ Module msgbox_bas
         mbTitel = Titel
         mbIcon = Icon
         mbText = Text
-        ' The caller gets 3 unless the form changes mbOK before Show returns.
+        ' The box is modal, so the caller gets 1 after OK and 3 when it was closed otherwise.
         mbOK = 3
-        mb.Show()
+        mb.ShowDialog()
         Return mbOK
     End Function
 End Module

@@ -167,10 +167,13 @@ Public Class Jobs
     <Fact>
     Public Sub J10_ProgramInfo_ShowsNameAndVersion()
         Run(Sub()
+                Dim gezeigt As String = ""
+                Sobald("msgboxX", Sub(m As msgboxX)
+                                      gezeigt = m.Text & ": " & m.TextBox1.Text
+                                      m.MenuItem1.PerformClick()
+                                  End Sub)
                 Zeige().MenuItem5.PerformClick()
-                Assert.True(mb.Visible)
-                Assert.Equal("Info", mb.Text)
-                Assert.Equal("Internet Zeitung 2.0", mb.TextBox1.Text)
+                Assert.Equal("Info: Internet Zeitung 2.0", gezeigt)
             End Sub)
     End Sub
 
@@ -243,20 +246,17 @@ Public Class Jobs
     <Fact>
     Public Sub J15_MessageBox_ShowsHidesAndShowsAgain()
         Run(Sub()
-                Dim d = Rules.Eigene("")
-                d.MenuItem4.PerformClick()
-                Assert.True(mb.Visible)
-                Assert.Equal("Hilfe...", mb.Text)
-                Assert.StartsWith("Sie können diese Liste", mb.TextBox1.Text)
-                Assert.NotNull(mb.PictureBox1.Image)
-                mb.Close()
-                Assert.False(mb.Visible)
-                Assert.Equal(3, MsgBoxB("zwei", 48, "Titel"))
-                Assert.True(mb.Visible)
-                Assert.Equal("zwei", mb.TextBox1.Text)
-                mb.MenuItem1.PerformClick()
-                Assert.False(mb.Visible)
-                Assert.Equal(1, mbOK)
+                Dim gezeigt As New List(Of String)
+                Sobald("msgboxX", Sub(m As msgboxX)
+                                      gezeigt.Add(m.Text & ": " & m.TextBox1.Text)
+                                      Assert.NotNull(m.PictureBox1.Image)
+                                      If gezeigt.Count = 1 Then m.Close() Else m.MenuItem1.PerformClick()
+                                  End Sub, True)
+                Rules.Eigene("").MenuItem4.PerformClick()
+                Assert.Equal(3, mbOK)
+                Assert.Equal(1, MsgBoxB("zwei", 48, "Titel"))
+                Assert.StartsWith("Hilfe...: Sie können diese Liste", gezeigt(0))
+                Assert.Equal("Titel: zwei", gezeigt(1))
             End Sub)
     End Sub
 
