@@ -139,10 +139,10 @@ Public Class Eigene
                     ' while the loop below ends only at end of file, when ReadLine returns
                     ' Nothing.
                     If Not linezeile = Nothing Then
-                        ' Each line must hold at least three "|"-separated fields; fields after
-                        ' the third are ignored. A shorter line makes zeilen(1) or zeilen(2)
-                        ' throw, which jumps to the Catch, so later lines are not loaded.
+                        ' Each line holds three "|"-separated fields; fields after the third are
+                        ' ignored, and a shorter line gets empty fields.
                         zeilen = Split(linezeile, "|")
+                        ReDim Preserve zeilen(2)
                         Dim s1 = zeilen(0)
                         Dim s2 = zeilen(1)
                         Dim s3 = zeilen(2)

@@ -308,12 +308,13 @@ Public Class Form1
                 stringLine = lreader.ReadLine()
 
 
-                ' Each line is "topic|category|url". Empty lines are skipped, and the third field
-                ' is the URL that SelectedIndexChanged opens. The loop ends when ReadLine returns
-                ' Nothing at end of file.
+                ' Each line is "topic|category|url". Empty lines are skipped, a shorter line gets
+                ' empty fields, and the third field is the URL that SelectedIndexChanged opens. The
+                ' loop ends when ReadLine returns Nothing at end of file.
                 If stringLine <> Nothing Then
 
                     teile = Split(stringLine, "|")
+                    ReDim Preserve teile(2)
                     Dim item0 = teile(0)
                     Dim item1 = teile(1)
                     Dim item2 = teile(2)

@@ -14,11 +14,16 @@ Public Class Rules
     End Function
 
     <Fact>
-    Public Sub ListFile_ShortLineEndsLoadingAndIsDropped()
+    Public Sub ListFile_ShortLineGetsEmptyFields()
         Run(Sub()
-                Dim d = Eigene("A|B|C" & vbLf & "kurz" & vbLf & "D|E|F" & vbLf)
-                Assert.Equal(1, d.ListView1.Items.Count)
-                Assert.Equal({"A|B|C"}, IO.File.ReadAllLines(Jobs.Liste))
+                Dim zeilen = "A|B|C" & vbLf & "kurz" & vbLf & "D|E|F" & vbLf
+                IO.File.WriteAllText(Jobs.Liste, zeilen)
+                Dim f = Zeige()
+                f.MenuItem15.PerformClick()
+                Assert.Equal({"kurz", "", ""}, f.ListView1.Items(1).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
+                Dim d = Eigene(zeilen)
+                Assert.Equal(3, d.ListView1.Items.Count)
+                Assert.Equal({"A|B|C", "kurz||", "D|E|F"}, IO.File.ReadAllLines(Jobs.Liste))
             End Sub)
     End Sub
 
