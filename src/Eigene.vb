@@ -164,6 +164,11 @@ Public Class Eigene
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
         On Error Resume Next
         If Power = False Then Exit Sub
+        ' With no row selected, Button1 adds again, as after Neu.
+        If ListView1.SelectedIndices.Count = 0 Then
+            Button3_Click(sender, e)
+            Exit Sub
+        End If
         ' From here on Button1 changes the selected row instead of adding a new one.
         changex = True
         If Sprache = 0 Then Button1.Text = "Ändern"
@@ -266,6 +271,7 @@ Public Class Eigene
         On Error Resume Next
         InputPanel1.Enabled = False
 
+        If ListView1.SelectedIndices.Count = 0 Then Exit Sub
         Dim sx = ListView1.SelectedIndices(0)
         If sx < 0 Then Exit Sub
         Dim antwort As Object

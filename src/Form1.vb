@@ -343,6 +343,7 @@ Public Class Form1
         On Error Resume Next
 
         If Power = False Then Exit Sub
+        If ListView1.SelectedIndices.Count = 0 Then Exit Sub
 
         Dim urllink As String
         Dim urladresse As Object

@@ -94,6 +94,8 @@ Public Class Jobs
                 f.Button1.PerformClick()
                 Assert.True(f.ListView1.Visible)
                 Assert.False(f.WebBrowser2.Visible)
+                f.ListView1.SelectedItems.Clear()
+                Assert.False(f.WebBrowser2.Visible)
             End Sub)
     End Sub
 

@@ -50,7 +50,7 @@ Public Class Rules
     End Sub
 
     <Fact>
-    Public Sub Eigene_SelectedRowIsChangedAndNewClears()
+    Public Sub Eigene_SelectedRowIsChangedAndNewOrNoSelectionAddsAgain()
         Run(Sub()
                 Dim d = Eigene("A|B|C" & vbLf & "D|E|F" & vbLf)
                 d.ListView1.Items(1).Selected = True
@@ -60,6 +60,8 @@ Public Class Rules
                 Assert.Equal({"A|B|C", "D|X|F"}, IO.File.ReadAllLines(Jobs.Liste))
                 d.Button3.PerformClick()
                 Assert.Equal({"", "", "", "Hinzufügen"}, {d.TextBox1.Text, d.TextBox2.Text, d.TextBox3.Text, d.Button1.Text})
+                d.ListView1.SelectedItems.Clear()
+                Assert.Equal({"", "", "", "Hinzufügen"}, {d.TextBox1.Text, d.TextBox2.Text, d.TextBox3.Text, d.Button1.Text})
             End Sub)
     End Sub
 
@@ -68,6 +70,8 @@ Public Class Rules
         Run(Sub()
                 Dim d = Eigene("A|B|C" & vbLf & "D|E|F" & vbLf)
                 Dim fragen = Antworte(DialogResult.No, DialogResult.Yes)
+                d.MenuItem2.PerformClick()
+                Assert.Empty(fragen)
                 d.ListView1.Items(0).Selected = True
                 d.MenuItem2.PerformClick()
                 Assert.Equal(2, d.ListView1.Items.Count)
