@@ -58,11 +58,13 @@ Public Class GPRS
     End Sub
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
+        If Not IsNumeric(TextBox1.Text) Then Exit Sub
         gprsSET()
         InputPanel2.Enabled = False
         Me.Close()
     End Sub
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
+        If Not IsNumeric(TextBox1.Text) Then Exit Sub
         ' Settings are written first so they are in place when the device restarts.
         gprsSET()
         Me.SoftReset()
@@ -81,8 +83,8 @@ Public Class GPRS
         End If
         key.SetValue("SuspendResume", ergebnis)
 
-        ' Stored as a DWord, so the text box must hold a whole number of seconds.
-        key.SetValue("CacheTime", Me.TextBox1.Text, RegistryValueKind.DWord)
+        ' Stored as a DWord; the menu items only get here with a number in the text box.
+        key.SetValue("CacheTime", CInt(Me.TextBox1.Text), RegistryValueKind.DWord)
         key.Close()
     End Sub
     Sub SoftReset()

@@ -92,6 +92,9 @@ Public Class Rules
                 g.Show()
                 Assert.True(g.RadioButton2.Checked)
                 g.RadioButton1.Checked = True
+                g.TextBox1.Text = "sechzig"
+                g.MenuItem1.PerformClick()
+                Assert.True(g.Visible)
                 g.TextBox1.Text = "60"
                 g.MenuItem1.PerformClick()
                 key = Registry.LocalMachine.OpenSubKey("Comm\ConnMgr\Planner\Settings")
