@@ -163,7 +163,9 @@ Public Class Form1
 
             bmpGrafik.DrawString("Newspaper", fontx, textpen, x, y)
         End If
-
+        textpen.Dispose()
+        fontx.Dispose()
+        bmpGrafik.Dispose()
 
     End Sub
 
