@@ -27,7 +27,7 @@ Public Class Eigene
     ''' Power stays False while the list is filled, so ListView1_SelectedIndexChanged ignores events
     ''' raised during loading and doesn't switch to edit mode or fill the text boxes.
     ''' </summary>
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Eigene_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Power = False
 
         initsprache()
@@ -314,7 +314,7 @@ Public Class Eigene
         Me.Close()
     End Sub
 
-    Private Sub Form2_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub Eigene_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         initdisplay()
     End Sub
 

@@ -223,8 +223,8 @@ Public Class Form1
     End Sub
 
     Private Sub MenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem12.Click
-        Dim url As New GPRS
-        url.ShowDialog()
+        Dim dialog As New GPRS
+        dialog.ShowDialog()
     End Sub
 
     Private Sub WebBrowser1_DocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs)
@@ -234,8 +234,8 @@ Public Class Form1
     Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
         Dim x As Object
         x = Internet_Zeitung.st
-        Dim url As New internet
-        url.ShowDialog()
+        Dim dialog As New internet
+        dialog.ShowDialog()
         ' The start page is reloaded only if the dialog changed st.
         If st <> x Then openurl()
 
@@ -259,8 +259,8 @@ Public Class Form1
     End Sub
 
     Private Sub MenuItem14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem14.Click
-        Dim st As New Eigene
-        st.ShowDialog()
+        Dim dialog As New Eigene
+        dialog.ShowDialog()
 
 
         loadliste()

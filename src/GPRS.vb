@@ -19,7 +19,7 @@ Public Class GPRS
         'Add any initialization after the InitializeComponent() call
     End Sub
 
-    Private Sub Form3_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub GPRS_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         initSprache()
         GPRSGET()
     End Sub
@@ -91,9 +91,9 @@ Public Class GPRS
         Dim melden As Object
         If Sprache = 0 Then melden = "Wollen Sie jetzt ein Softreset durchführen?"
         If Sprache = 1 Then melden = "Would you like to perform a softreset now?"
-        Dim mb As Object = MsgBox(melden, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Softreset...")
+        Dim antwort As Object = MsgBox(melden, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Softreset...")
         ' The device call runs only after the user answers Yes.
-        If mb = MsgBoxResult.No Then Exit Sub
+        If antwort = MsgBoxResult.No Then Exit Sub
         Dim rc As Boolean
         Dim dontcare1 As Long
         rc = KernelIoControl(&H101003C, "", 0, "", 0, dontcare1)
