@@ -45,13 +45,13 @@ Public Class Form1
 
     End Sub
     Sub display()
-        Dim becrw As Object
-        becrw = 1
-        If vga() = True Then becrw = 2
+        Dim faktor As Object
+        faktor = 1
+        If vga() = True Then faktor = 2
 
         ' Column 0 takes the list width minus the category column, minus 24 px (48 px on VGA). The
         ' URL column stays at width 0 from the designer.
-        ListView1.Columns(0).Width = (ListView1.Width - ListView1.Columns(1).Width) - (24 * (becrw))
+        ListView1.Columns(0).Width = (ListView1.Width - ListView1.Columns(1).Width) - (24 * (faktor))
     End Sub
     Sub initsprache()
 
@@ -78,19 +78,19 @@ Public Class Form1
     End Sub
     Sub initpic()
 
-        Dim becrw As Object
-        becrw = 1
-        If vga() = True Then becrw = 2
+        Dim faktor As Object
+        faktor = 1
+        If vga() = True Then faktor = 2
 
         Dim rec As Size
 
-        rec.Height = 16 * becrw
-        rec.Width = 16 * becrw
+        rec.Height = 16 * faktor
+        rec.Width = 16 * faktor
         ImageList1.ImageSize = rec
 
 
         Dim breite = ListView1.Width
-        Dim hoehe = 20 * becrw
+        Dim hoehe = 20 * faktor
 
         Dim posy
         Dim posx As Object = ListView1.Left
@@ -100,26 +100,26 @@ Public Class Form1
         Dim imageAttributes As New Imaging.ImageAttributes
 
 
-        Dim x1x = Screen.PrimaryScreen.Bounds.Width
-        Dim y2x = Screen.PrimaryScreen.Bounds.Height
+        Dim schirmbreite = Screen.PrimaryScreen.Bounds.Width
+        Dim schirmhoehe = Screen.PrimaryScreen.Bounds.Height
 
         Dim Datei As String
         Datei = "800.jpg"
 
         ' The background is picked by exact screen size. Any size not listed falls back to
         ' "800.jpg".
-        If x1x = 240 And y2x = 240 Then Datei = "240.jpg"
-        If x1x = 240 And y2x = 320 Then Datei = "320.jpg"
-        If x1x = 320 And y2x = 240 Then Datei = "320.jpg"
-        If x1x = 320 And y2x = 320 Then Datei = "320.jpg"
+        If schirmbreite = 240 And schirmhoehe = 240 Then Datei = "240.jpg"
+        If schirmbreite = 240 And schirmhoehe = 320 Then Datei = "320.jpg"
+        If schirmbreite = 320 And schirmhoehe = 240 Then Datei = "320.jpg"
+        If schirmbreite = 320 And schirmhoehe = 320 Then Datei = "320.jpg"
 
 
-        If x1x = 480 And y2x = 640 Then Datei = "640.jpg"
-        If x1x = 480 And y2x = 800 Then Datei = "800.jpg"
+        If schirmbreite = 480 And schirmhoehe = 640 Then Datei = "640.jpg"
+        If schirmbreite = 480 And schirmhoehe = 800 Then Datei = "800.jpg"
 
 
-        If x1x = 640 And y2x = 480 Then Datei = "640.jpg"
-        If x1x = 800 And y2x = 480 Then Datei = "800.jpg"
+        If schirmbreite = 640 And schirmhoehe = 480 Then Datei = "640.jpg"
+        If schirmbreite = 800 And schirmhoehe = 480 Then Datei = "800.jpg"
 
         PictureBox1.Image = New Bitmap(Pfad & Datei)
 
@@ -139,16 +139,16 @@ Public Class Form1
         ' Draws the title into PictureBox1.Image itself, so initpic must have loaded that image
         ' first.
         Dim bmpGrafik As Graphics = Graphics.FromImage(PictureBox1.Image)
-        Dim x1x = Screen.PrimaryScreen.Bounds.Width
-        Dim y2x = Screen.PrimaryScreen.Bounds.Height
+        Dim schirmbreite = Screen.PrimaryScreen.Bounds.Width
+        Dim schirmhoehe = Screen.PrimaryScreen.Bounds.Height
 
-        Dim becrw As Double
-        becrw = 1
-        If vga() = True Then becrw = 2
+        Dim faktor As Double
+        faktor = 1
+        If vga() = True Then faktor = 2
 
 
-        Dim x As Int32 = 10 * becrw
-        Dim y As Int32 = 10 * becrw
+        Dim x As Int32 = 10 * faktor
+        Dim y As Int32 = 10 * faktor
 
         Dim fontx As Font = New Font("Tahoma", 16, FontStyle.Regular)
 
@@ -232,27 +232,27 @@ Public Class Form1
     End Sub
 
     Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
-        Dim x As Object
-        x = Internet_Zeitung.st
+        Dim alt As Object
+        alt = st
         Dim dialog As New internet
         dialog.ShowDialog()
         ' The start page is reloaded only if the dialog changed st.
-        If st <> x Then openurl()
+        If st <> alt Then openurl()
 
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
-        Dim RAS As Object
+        Dim fenster As Object
         Const WM_CLOSE As Integer = &H10
 
 
         ' Runs every 10 ms (Timer1 is enabled with Interval 10). It looks for a top-level window
         ' of class "Dialog" with exactly this title and sends WM_CLOSE (&H10) to it. A dialog with
         ' any other title is left open.
-        RAS = Internet_Zeitung.FindWindow("Dialog", "Favoriten hinzufügen")
+        fenster = FindWindow("Dialog", "Favoriten hinzufügen")
 
-        If RAS <> 0 Then Internet_Zeitung.SendMessage(RAS, WM_CLOSE, 0, 0)
+        If fenster <> 0 Then SendMessage(fenster, WM_CLOSE, 0, 0)
 
 
 
