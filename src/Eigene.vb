@@ -127,7 +127,6 @@ Public Class Eigene
 
     Sub loadliste()
         Dim zeilen(), linezeile As String
-        Dim listzaehler As Integer = 0
         Dim analyse As StreamReader
         ListView1.Items.Clear()
         Try
@@ -143,14 +142,11 @@ Public Class Eigene
                         ' ignored, and a shorter line gets empty fields.
                         zeilen = Split(linezeile, "|")
                         ReDim Preserve zeilen(2)
-                        Dim s1 = zeilen(0)
-                        Dim s2 = zeilen(1)
-                        Dim s3 = zeilen(2)
                         Dim zeile1 = New ListViewItem
                         ListView1.Items.Add(zeile1)
-                        zeile1.Text = s1
-                        zeile1.SubItems.Add(s2)
-                        zeile1.SubItems.Add(s3)
+                        zeile1.Text = zeilen(0)
+                        zeile1.SubItems.Add(zeilen(1))
+                        zeile1.SubItems.Add(zeilen(2))
                         zeile1.ImageIndex = 0
                     End If
                 Loop Until linezeile Is Nothing
@@ -174,19 +170,12 @@ Public Class Eigene
         If Sprache = 0 Then Button1.Text = "Ändern"
         If Sprache = 1 Then Button1.Text = "Change"
 
-        Dim s1, s2, s3 As Object
         Dim sx = ListView1.SelectedIndices(0)
         If sx < 0 Then Exit Sub
-        s1 = ListView1.Items(sx).Text
-        s2 = ListView1.Items(sx).SubItems(1).Text
-        s3 = ListView1.Items(sx).SubItems(2).Text
         'Zeile auf das Formular angezeigen
-        TextBox1.Text = ""
-        TextBox2.Text = ""
-        TextBox3.Text = ""
-        TextBox1.Text = s1
-        TextBox2.Text = s2
-        TextBox3.Text = s3
+        TextBox1.Text = ListView1.Items(sx).Text
+        TextBox2.Text = ListView1.Items(sx).SubItems(1).Text
+        TextBox3.Text = ListView1.Items(sx).SubItems(2).Text
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
@@ -235,15 +224,10 @@ Public Class Eigene
         On Error Resume Next
         Dim zeilenx As Object
         Dim file As StreamWriter
-        Dim datei As Object = dateix
-        file = IO.File.CreateText(datei)
-        Dim s1, s2, s3 As Object
+        file = IO.File.CreateText(dateix)
 
         For zeilenx = 0 To ListView1.Items.Count - 1
-            s1 = ListView1.Items(zeilenx).Text
-            s2 = ListView1.Items(zeilenx).SubItems(1).Text
-            s3 = ListView1.Items(zeilenx).SubItems(2).Text
-            file.WriteLine(s1 & "|" & s2 & "|" & s3)
+            file.WriteLine(ListView1.Items(zeilenx).Text & "|" & ListView1.Items(zeilenx).SubItems(1).Text & "|" & ListView1.Items(zeilenx).SubItems(2).Text)
         Next
         ' With zero rows, one header line is still written, so the file always holds at least one
         ' row.

@@ -139,8 +139,6 @@ Public Class Form1
         ' Draws the title into PictureBox1.Image itself, so initpic must have loaded that image
         ' first.
         Dim bmpGrafik As Graphics = Graphics.FromImage(PictureBox1.Image)
-        Dim schirmbreite = Screen.PrimaryScreen.Bounds.Width
-        Dim schirmhoehe = Screen.PrimaryScreen.Bounds.Height
 
         Dim faktor As Double
         faktor = 1
@@ -276,7 +274,6 @@ Public Class Form1
         Power = False
 
         Dim teile() As String
-        Dim COUNT As Integer = 0
         ListView1.Items.Clear()
 
         ListView1.View = View.Details
@@ -317,19 +314,16 @@ Public Class Form1
 
                     teile = Split(stringLine, "|")
                     ReDim Preserve teile(2)
-                    Dim item0 = teile(0)
-                    Dim item1 = teile(1)
-                    Dim item2 = teile(2)
 
 
                     Dim newItem As System.Windows.Forms.ListViewItem
                     newItem = New System.Windows.Forms.ListViewItem()
                     ListView1.Items.Add(newItem)
 
-                    newItem.Text = item0
+                    newItem.Text = teile(0)
 
-                    newItem.SubItems.Add(item1)
-                    newItem.SubItems.Add(item2)
+                    newItem.SubItems.Add(teile(1))
+                    newItem.SubItems.Add(teile(2))
 
                     newItem.ImageIndex = 0
 
@@ -351,9 +345,9 @@ Public Class Form1
         Dim urladresse As Object
 
 
-        Dim auswahl As Object = ListView1.SelectedIndices(0)
+        Dim auswahl As Integer = ListView1.SelectedIndices(0)
 
-        urladresse = ListView1.Items(CInt(auswahl)).SubItems(2).Text
+        urladresse = ListView1.Items(auswahl).SubItems(2).Text
 
 
 

@@ -47,9 +47,9 @@ Public Class GPRS
         ' Only the exact string "~GPRS!" selects "don't disconnect"; a missing or different value
         ' selects automatic disconnect.
         If ergebnis = "~GPRS!" Then
-            RadioButton1.Checked() = True
+            RadioButton1.Checked = True
         Else
-            RadioButton2.Checked() = True
+            RadioButton2.Checked = True
         End If
     End Sub
 
@@ -94,9 +94,7 @@ Public Class GPRS
         Dim antwort As Object = MsgBox(melden, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Softreset...")
         ' The device call runs only after the user answers Yes.
         If antwort = MsgBoxResult.No Then Exit Sub
-        Dim rc As Boolean
-        Dim dontcare1 As Long
-        rc = KernelIoControl(&H101003C, "", 0, "", 0, dontcare1)
+        KernelIoControl(&H101003C, "", 0, "", 0, 0)
     End Sub
 
 End Class

@@ -18,21 +18,21 @@ Public Class internet
     Public Sub setx()
         On Error Resume Next
         Dim pfad As Object
-        Dim x As Microsoft.Win32.RegistryKey
+        Dim x As RegistryKey
         ie = CheckBox1.Checked
         If ie = True Then
             ' If no card is found, getstoragecard returns Nothing and the path becomes just
             ' "\Temp".
             pfad = getstoragecard() & "\Temp"
             x = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", True)
-            x.SetValue("Cache", pfad, Microsoft.Win32.RegistryValueKind.String)
+            x.SetValue("Cache", pfad, RegistryValueKind.String)
             x.Close()
             Exit Sub
         End If
         ' Unchecking restores this fixed default cache folder.
         Dim startspeicher As String = "\Windows\Profiles\guest\Temporary Internet Files"
-        x = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", True)
-        x.SetValue("Cache", startspeicher, Microsoft.Win32.RegistryValueKind.String)
+        x = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", True)
+        x.SetValue("Cache", startspeicher, RegistryValueKind.String)
         x.Close()
     End Sub
     Public Function getstoragecard()
@@ -45,10 +45,8 @@ Public Class internet
     End Function
     Public Function DriveExist(ByVal verzeichnis) As Boolean
         On Error Resume Next
-        Dim x As Object
-        x = GetFileAttributes(verzeichnis)
         ' Any other attribute combination gives False.
-        If x = &H110 Then DriveExist = True : Exit Function
+        If GetFileAttributes(verzeichnis) = &H110 Then DriveExist = True : Exit Function
         DriveExist = False
     End Function
 
