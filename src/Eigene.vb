@@ -261,36 +261,34 @@ Public Class Eigene
         Dim antwort As Object
         If Sprache = 0 Then antwort = MsgBox("Wollen Sie diese Webcam löschen: " & ListView1.Items(sx).Text & " ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Löschen...")
         If Sprache = 1 Then antwort = MsgBox("Would you like delete this webcam: " & ListView1.Items(sx).Text & " ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Delete...")
-        ' 7 is the result for No, so only No keeps the row.
-        If antwort = 7 Then Exit Sub
+        ' Only No keeps the row.
+        If antwort = MsgBoxResult.No Then Exit Sub
         ListView1.Items.RemoveAt(sx)
         speichern()
     End Sub
 
 
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
-        ' Carriage return plus line feed, used to start new paragraphs in the help text.
-        Dim nx = Chr(13) & Chr(10)
         Dim s
         If Sprache = 0 Then
             s = "Sie können diese Liste auch am Desktop PC bearbeiten. "
             s += "Die Datei heißt 'My Documents\Internet Podcasts.txt'. "
             s += "Fügen Sie Zeilen in folgendem Format hinzu: "
-            s += "Thema|Kategorie|URL" & nx & nx
+            s += "Thema|Kategorie|URL" & vbCrLf & vbCrLf
             s += "Weltweite Podcast Links finden Sie im Internet, wenn Sie z.B. auf www.rss-verzeichnis.de oder auf den Internetseiten der jeweiligen Anbieter. "
             s += "Wenn Sie einen RSS-Link gefunden haben, fügen Sie diesen link in die o.g. Datei ein. Der Link hat z.B. die Endung RSS, XML oder RDF. "
-            s += "Aber auch normal HTML Seiten (sollte für Pocket PC sein) funktionieren. " & nx & nx
+            s += "Aber auch normal HTML Seiten (sollte für Pocket PC sein) funktionieren. " & vbCrLf & vbCrLf
             s += "Nicht alle RSS bzw. XML Links funktionieren. Wenn ein '?' in dem Link enthalten ist, ersetzen Sie es durch ein '&'. "
-            MsgBoxB(s, 64, "Hilfe...")
+            MsgBoxB(s, MsgBoxStyle.Information, "Hilfe...")
         Else
             s = "You can also edit this list on your Desktop PC. "
             s += "The name of the file is 'My Documents\Internet Podcasts.txt'. "
             s += "Add rows in follow format: "
-            s += "Topic|Category|URL" & nx & nx
+            s += "Topic|Category|URL" & vbCrLf & vbCrLf
             s += "Wordwide Podcast Links you find in the Internet, if e.g. enter 'RSS itunes Podcast' in Google. "
             s += "If you found a RSS-Link, please paste this link in the file 'My Documents\Internet Podcast.txt'. "
             s += "The file extension is RSS, XML or RDS. Also work normaly HTML-files."
-            MsgBoxB(s, 64, "Help...")
+            MsgBoxB(s, MsgBoxStyle.Information, "Help...")
         End If
     End Sub
 

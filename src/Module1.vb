@@ -50,7 +50,7 @@ Module Module1
     End Function
 
     Sub Programminfo()
-        MsgBoxB(app & " " & ver, 64, "Info")
+        MsgBoxB(app & " " & ver, MsgBoxStyle.Information, "Info")
     End Sub
 
     Sub mailTorvirel()

@@ -6,16 +6,16 @@ Public Class msgboxX
         Me.Text = mbTitel
         TextBox1.Text = mbText
         Select Case mbIcon
-            Case 16 : PictureBox1.Image = SystemIcons.Hand.ToBitmap()
-            Case 32 : PictureBox1.Image = SystemIcons.Question.ToBitmap()
-            Case 48 : PictureBox1.Image = SystemIcons.Exclamation.ToBitmap()
-            Case 64 : PictureBox1.Image = SystemIcons.Information.ToBitmap()
+            Case MsgBoxStyle.Critical : PictureBox1.Image = SystemIcons.Hand.ToBitmap()
+            Case MsgBoxStyle.Question : PictureBox1.Image = SystemIcons.Question.ToBitmap()
+            Case MsgBoxStyle.Exclamation : PictureBox1.Image = SystemIcons.Exclamation.ToBitmap()
+            Case MsgBoxStyle.Information : PictureBox1.Image = SystemIcons.Information.ToBitmap()
             Case Else : PictureBox1.Image = Nothing
         End Select
     End Sub
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
-        mbOK = 1
+        mbOK = MsgBoxResult.Ok
         ' Ends ShowDialog; a modal form is only hidden, so the one instance mb can show again.
         Me.DialogResult = DialogResult.OK
     End Sub
