@@ -1,6 +1,6 @@
 Imports Microsoft.Win32
 
-' One short test for each job of the program (shared/JOBS.md), driven through Form1 as a user would.
+' One short test for each job of the program, driven through Form1 as a user would.
 Public Class Jobs
     Public Const Liste As String = "My Documents\Internet Zeitung.txt"
     Public Shared ReadOnly Settings As String = Pfad & "Einstellungen.txt"
@@ -10,7 +10,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J01_Start_ShowsTitledPictureAndStartPage()
+    Public Sub Start_ShowsTitledPictureAndStartPage()
         Run(Sub()
                 Dim f = Zeige()
                 Assert.Equal("Internet Zeitung", f.Text)
@@ -24,7 +24,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J02_Language_FollowsTheSystemLanguage()
+    Public Sub Language_FollowsTheSystemLanguage()
         Run(Sub()
                 Dim f = Zeige()
                 Assert.Equal(0, Sprache)
@@ -40,7 +40,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J03_StartPage_HidesListAndEntry()
+    Public Sub StartPage_HidesListAndEntry()
         Run(Sub()
                 SchreibeListe()
                 Dim f = Zeige()
@@ -55,7 +55,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J04_Back_GoesBackInTheBrowser()
+    Public Sub Back_GoesBackInTheBrowser()
         Run(Sub()
                 Dim f = Zeige()
                 f.MenuItem10.PerformClick()
@@ -64,7 +64,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J05_OwnList_ShowsFileRowsAndGoesBack()
+    Public Sub OwnList_ShowsFileRowsAndGoesBack()
         Run(Sub()
                 SchreibeListe()
                 Dim f = Zeige()
@@ -81,7 +81,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J06_OpenEntry_CoversListUntilX()
+    Public Sub OpenEntry_CoversListUntilX()
         Run(Sub()
                 SchreibeListe()
                 Dim f = Zeige()
@@ -100,7 +100,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J07_Gprs_ShowsAppliesAndAsksBeforeSoftreset()
+    Public Sub Gprs_ShowsAppliesAndAsksBeforeSoftreset()
         Run(Sub()
                 Dim key = Registry.LocalMachine.CreateSubKey("Comm\ConnMgr\Planner\Settings")
                 key.SetValue("SuspendResume", "~GPRS!")
@@ -125,7 +125,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J08_Internet_CacheOnCardWrittenAndSaved()
+    Public Sub Internet_CacheOnCardWrittenAndSaved()
         Run(Sub()
                 Dim key = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders")
                 key.SetValue("Cache", "\Windows\Profiles\guest\Temporary Internet Files")
@@ -148,7 +148,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J09_EditOwnList_AddedRowIsSavedAndShown()
+    Public Sub EditOwnList_AddedRowIsSavedAndShown()
         Run(Sub()
                 Sobald("Eigene", Sub(d As Eigene)
                                      d.TextBox1.Text = "Sport"
@@ -167,7 +167,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J10_ProgramInfo_ShowsNameAndVersion()
+    Public Sub ProgramInfo_ShowsNameAndVersion()
         Run(Sub()
                 Dim gezeigt As String = ""
                 Sobald("msgboxX", Sub(m As msgboxX)
@@ -200,7 +200,7 @@ Public Class Jobs
     End Function
 
     <Fact>
-    Public Sub J11_Mail_StartsMailProgramWithMakersAddress()
+    Public Sub Mail_StartsMailProgramWithMakersAddress()
         Run(Sub()
                 Dim datei = Aufzeichnen("tmail.exe")
                 Zeige().MenuItem6.PerformClick()
@@ -209,7 +209,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J12_Www_StartsBrowserWithMakersSite()
+    Public Sub Www_StartsBrowserWithMakersSite()
         Run(Sub()
                 Dim datei = Aufzeichnen("iexplore.exe")
                 Zeige().MenuItem7.PerformClick()
@@ -218,7 +218,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J13_Exit_SavesAndNextStartReopensList()
+    Public Sub Exit_SavesAndNextStartReopensList()
         Run(Sub()
                 SchreibeListe()
                 Dim f = Zeige()
@@ -233,7 +233,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J14_Timer_LooksForFavouritesDialog()
+    Public Sub Timer_LooksForFavouritesDialog()
         Run(Sub()
                 Dim f = Zeige()
                 Assert.True(f.Timer1.Enabled)
@@ -246,7 +246,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J15_MessageBox_ShowsHidesAndShowsAgain()
+    Public Sub MessageBox_ShowsHidesAndShowsAgain()
         Run(Sub()
                 Dim gezeigt As New List(Of String)
                 Sobald("msgboxX", Sub(m As msgboxX)
@@ -263,7 +263,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J16_KeyPress_EchoesTheKey()
+    Public Sub KeyPress_EchoesTheKey()
         Run(Sub()
                 Dim f = Zeige()
                 Dim texte = Antworte(DialogResult.OK)
