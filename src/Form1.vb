@@ -302,7 +302,7 @@ Public Class Form1
         If IO.File.Exists(datei) = True Then
 
             Dim stringLine As String
-            Dim lreader As New System.IO.StreamReader(datei)
+            Dim lreader As New IO.StreamReader(datei)
             Do
                 stringLine = lreader.ReadLine()
 
@@ -316,8 +316,8 @@ Public Class Form1
                     ReDim Preserve teile(2)
 
 
-                    Dim newItem As System.Windows.Forms.ListViewItem
-                    newItem = New System.Windows.Forms.ListViewItem()
+                    Dim newItem As ListViewItem
+                    newItem = New ListViewItem()
                     ListView1.Items.Add(newItem)
 
                     newItem.Text = teile(0)

@@ -17,23 +17,23 @@ Public Class internet
     End Sub
     Public Sub setx()
         On Error Resume Next
-        Dim pfad As Object
-        Dim x As RegistryKey
+        Dim cachepfad As Object
+        Dim key As RegistryKey
         ie = CheckBox1.Checked
         If ie = True Then
             ' If no card is found, getstoragecard returns Nothing and the path becomes just
             ' "\Temp".
-            pfad = getstoragecard() & "\Temp"
-            x = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", True)
-            x.SetValue("Cache", pfad, RegistryValueKind.String)
-            x.Close()
+            cachepfad = getstoragecard() & "\Temp"
+            key = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", True)
+            key.SetValue("Cache", cachepfad, RegistryValueKind.String)
+            key.Close()
             Exit Sub
         End If
         ' Unchecking restores this fixed default cache folder.
         Dim startspeicher As String = "\Windows\Profiles\guest\Temporary Internet Files"
-        x = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", True)
-        x.SetValue("Cache", startspeicher, RegistryValueKind.String)
-        x.Close()
+        key = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", True)
+        key.SetValue("Cache", startspeicher, RegistryValueKind.String)
+        key.Close()
     End Sub
     Public Function getstoragecard()
         On Error Resume Next
